@@ -36,8 +36,9 @@ Public Class MainWindow
             AddHandler button.Click, Sub() command.OnClick()
             Toolbar.Controls.Add(button)
             Dim tool As IToolControl = TryCast(command, IToolControl)
-            If tool IsNot Nothing AndAlso tool.OnDrop(esriCmdBarType.esriCmdBarTypeToolbar) AndAlso tool.hWnd <> 0 Then
-                Toolbar.Controls.Add(Control.FromHandle(New IntPtr(tool.hWnd)))
+            If tool IsNot Nothing AndAlso tool.OnDrop(esriCmdBarType.esriCmdBarTypeToolbar) Then
+                Dim handle As Integer = tool.hWnd
+                If handle <> 0 Then Toolbar.Controls.Add(Control.FromHandle(New IntPtr(handle)))
             End If
         Next
     End Sub
