@@ -109,6 +109,7 @@ Public NotInheritable Class CYVOVOAlternative
                 Dim frmd As New a.bp
                 If Not frmd Is Nothing And Not frmd.Disposing Then
                     Dim rFormResult As DialogResult = frmd.ShowDialog()
+                    frmd.Dispose()
                 End If
             End If
         Catch
