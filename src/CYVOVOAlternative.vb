@@ -103,17 +103,17 @@ Public NotInheritable Class CYVOVOAlternative
         Try
             Dim pEEd As IEditor = a.k.fa
             If pEEd.EditState = esriEditState.esriStateEditing Then
-                Dim ent As MsgBoxResult = MsgBox(a.bb.aeu(365))
+                MsgBox(a.bb.aeu(365))
                 Exit Sub
             Else
                 Dim frmd As New a.bp
                 If Not frmd Is Nothing And Not frmd.Disposing Then
-                    Dim rFormResult As DialogResult = frmd.ShowDialog()
+                    frmd.ShowDialog()
                     frmd.Dispose()
                 End If
             End If
         Catch
-            Dim sds As MsgBoxResult = MsgBox(Err.Description & a.bb.aeu(444))
+            MsgBox(Err.Description & a.bb.aeu(444))
         End Try
 
 
