@@ -80,7 +80,6 @@ Public NotInheritable Class CYVOVOAbout
         Dim os As String = String.Empty
         Dim processor As String = String.Empty
         Dim memory As String = String.Empty
-        Dim lg As Boolean
         Dim bIsPrivate As Boolean = a.bc.aez
         If bIsPrivate Then
             processor = a.m.hq(a.bb.aeu(64))
@@ -98,7 +97,7 @@ Public NotInheritable Class CYVOVOAbout
                 af.hzy.Text = a.bb.aeu(257)
             End If
         Else
-            lg = a.i.dx(comp, os)
+            a.i.dx(comp, os)
             af.hzx.Text = comp
             af.hzw.Text = os
             af.hzy.Text = a.bb.aeu(282)
