@@ -76,11 +76,8 @@ Public NotInheritable Class CYVOVOAlternative
         a.bt.aus = CType(hook, ESRI.ArcGIS.ArcMapUI.IMxApplication)
         If TypeOf hook Is ESRI.ArcGIS.ArcMapUI.IMxApplication Then
 
-            Dim bIO As Boolean = False
-            Dim Path As String = a.m.hp
-            If Path = String.Empty Then
-                bIO = a.m.hr
-                If bIO Then
+            If a.m.hp = String.Empty Then
+                If a.m.hr Then
                     m_enabled = True
                 Else
                     m_enabled = False
