@@ -37,7 +37,6 @@ Public Module Algorithms
         ' and Euclid-style reduction. Example: (1, 2, 3, 4) gives -1, since 4 - 6 = -2.
         Dim q As Double
         Dim sign As Integer = 1
-        Dim nSwaps As Long = 0
         Dim zwap As Double
 
         ' With x1 or y2 zero the first product vanishes, so the result is minus the sign of y1*x2.
@@ -150,7 +149,6 @@ Public Module Algorithms
         ' Subtracting a multiple of one vector from the other keeps the determinant, so each pass
         ' shrinks the values until a comparison settles the sign.
         Do
-            nSwaps = nSwaps + 1
             q = Math.Floor(x2 / x1)
             x2 -= q * x1
             y2 -= q * y1
