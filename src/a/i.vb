@@ -21,12 +21,11 @@ Namespace a
         End Function
 
         ''' <summary>
-        ''' Fills in the machine's name and the OS version; True when both were found.
+        ''' Fills in the machine's name and the OS version.
         ''' </summary>
-        Friend Function dx(ByRef computer As String, ByRef os As String) As Boolean
+        Friend Sub dx(ByRef computer As String, ByRef os As String)
             computer = Environment.MachineName
             os = Environment.OSVersion.VersionString
-            Return computer <> String.Empty AndAlso os <> String.Empty
-        End Function
+        End Sub
     End Module
 End Namespace
